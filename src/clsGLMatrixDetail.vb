@@ -171,7 +171,6 @@ Friend Class clsGLMatrixDetail
         Dim typGLMatrixDetail As New cls_GLMatrixDetail
         Try
             Dim sSQL As String
-            sSQL = ""
 
             sSQL = GetSQL_GLMatrixDetail(sSearchClause)
             typGLMatrixDetail = Populate_GLMatrixDetail(gchlHandler.DatabaseObject.GetDataSet(sSQL))

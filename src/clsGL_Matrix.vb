@@ -68,7 +68,6 @@ Friend Class clsGL_Matrix
         Dim typGLMatrixDetail As New cls_GLMatrixDetail
         Try
             Dim sSQL As String
-            sSQL = ""
 
             sSQL = GetSQL_GL_Matrix_Value(typSearch)
             typGLMatrixDetail = clsGLMatrixDetail.Populate_GLMatrixDetail(gchlHandler.DatabaseObject.GetDataSet(sSQL))
